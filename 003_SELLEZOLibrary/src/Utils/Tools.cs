@@ -1,0 +1,119 @@
+using System;
+using System.Collections.Generic;
+using System.Drawing;
+using System.Globalization;
+using System.Reflection;
+using System.Text;
+using System.Windows.Forms;
+
+namespace SELLEZOLibrary.Utils
+{
+    class Tools
+    {
+        //static groups
+        public static string getDateTH(string date)
+        {
+            return getDate(date, "th-TH");
+        }
+
+        public static string getDateEN(string date)
+        {
+            return getDate(date, "en-US");
+        }
+
+        /// <summary>
+        /// date is yyyyMMdd in the Buddhist era; for en-US, 543 is subtracted, e.g. 2560 becomes
+        /// 2017. Unparseable dates give "".
+        /// </summary>
+        private static string getDate(string date, string format)
+        {
+            string year = date.Substring(0, 4);
+            // int.Parse throws on non-digits for en-US before the try block, unlike the th-TH
+            // path.
+            if (format == "en-US") { year = (int.Parse(date.Substring(0, 4)) - 543).ToString(); }
+            date = year + "-" + date.Substring(4, 2) + "-" + date.Substring(6, 2);
+            DateTime dt;
+            CultureInfo culture = new CultureInfo(format);
+
+            try
+            {
+                dt = DateTime.Parse(date, culture);
+            }
+            catch { return ""; }
+
+            string expiredate = dt.ToString("d MMM yyyy", culture);
+            return expiredate;
+        }
+
+        /// <summary>
+        /// The last three entries get sub-district, district and province prefixes when not blank;
+        /// the array must have at least three entries and is changed in place.
+        /// </summary>
+        public static string getAddress(string[] addr)
+        {
+            string fullAddr = "";
+            if (addr[addr.Length - 3].Trim() != "") { addr[addr.Length - 3] = "ต." + addr[addr.Length - 3]; }
+            if (addr[addr.Length - 2].Trim() != "") { addr[addr.Length - 2] = "อ." + addr[addr.Length - 2]; }
+            if (addr[addr.Length - 1].Trim() != "") { addr[addr.Length - 1] = "จ." + addr[addr.Length - 1]; }
+            foreach (string a in addr) { fullAddr += " " + a; }
+            return fullAddr.Trim();
+        }
+
+        /// <summary>
+        /// Shrinks the font in 0.5-point steps until the text fits the label width. Each step
+        /// creates a new Font and the old ones are not disposed.
+        /// </summary>
+        public static void autoFontScal(ref Label label1)
+        {
+            while (label1.Width < TextRenderer.MeasureText(label1.Text,
+                                                       new Font(label1.Font.FontFamily,
+                                                                label1.Font.Size,
+                                                                label1.Font.Style)).Width)
+            {
+                label1.Font = new Font(label1.Font.FontFamily, label1.Font.Size - 0.5f, label1.Font.Style);
+            }
+        }
+
+        public static string bin2str(byte[] data)
+        {
+            // Encoding.Default is the system ANSI code page, so the result depends on the
+            // machine's locale.
+            return Encoding.Default.GetString(data);
+        }
+
+        public static byte[] str2bin(string data)
+        {
+            return Encoding.Default.GetBytes(data);
+        }
+
+        public static byte[] cutByte(byte[] data, int offset, int size)
+        {
+            byte[] b = new byte[size];
+            System.Buffer.BlockCopy(data, offset, b, 0, size);
+            return b;
+        }
+
+        /// <summary>
+        /// Replaces blank string properties with "-". The first non-string or null property stops
+        /// processing, so later properties are left unchanged.
+        /// </summary>
+        public static T ConvertSpaceDataToDash<T>(T obj)
+        {
+            Type t = obj.GetType();
+            IList<PropertyInfo> props = new List<PropertyInfo>(t.GetProperties());
+
+            foreach (PropertyInfo prop in props)
+            {
+                try
+                {
+                    string str = (string)prop.GetValue(obj, null);
+                    if (str.Trim() == "") { prop.SetValue(obj, "-", null); }
+                }
+                catch (System.InvalidCastException) { return obj; }
+                catch (System.NullReferenceException) { return obj; }
+            }
+
+            return obj;
+        }
+    }
+}
