@@ -451,7 +451,7 @@ Public Class CardJTOP20IDv2L2
         ' The applet and block passed here must match the ones SetDataLayout dispatched on. The
         ' version itself is not passed, so the field enum type is what tells the two versions
         ' apart.
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_1_MOI, BlockIDType.Block_1, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_1_MOI, BlockIDType.Block_1, Loc.ToList, Len.ToList)
     End Sub
     ''' <summary>
     ''' Layout of MOI Block_1 version 4. The offsets and lengths are the same as version 3, and only
@@ -513,7 +513,7 @@ Public Class CardJTOP20IDv2L2
              14, _
              256 _
         }
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_1_MOI, BlockIDType.Block_1, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_1_MOI, BlockIDType.Block_1, Loc.ToList, Len.ToList)
     End Sub
 
     ''' <summary>
@@ -575,7 +575,7 @@ Public Class CardJTOP20IDv2L2
              256, _
              8 _
         }
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_1_MOI, BlockIDType.Block_2, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_1_MOI, BlockIDType.Block_2, Loc.ToList, Len.ToList)
     End Sub
     ''' <summary>
     ''' Layout of MOI2 Block_1 version 3, packed from byte 4 with no gaps. BornPlace and BornMoveIn
@@ -624,7 +624,7 @@ Public Class CardJTOP20IDv2L2
              256, _
              8 _
         }
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_2_MOI2, BlockIDType.Block_1, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_2_MOI2, BlockIDType.Block_1, Loc.ToList, Len.ToList)
     End Sub
 
     ''' <summary>
@@ -673,7 +673,7 @@ Public Class CardJTOP20IDv2L2
              256, _
              8 _
         }
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_3_MOI3, BlockIDType.Block_1, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_3_MOI3, BlockIDType.Block_1, Loc.ToList, Len.ToList)
 
     End Sub
     ''' <summary>
@@ -721,7 +721,7 @@ Public Class CardJTOP20IDv2L2
              256, _
              8 _
         }
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_4_MOI4, BlockIDType.Block_1, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_4_MOI4, BlockIDType.Block_1, Loc.ToList, Len.ToList)
     End Sub
 
     ''' <summary>
@@ -770,7 +770,7 @@ Public Class CardJTOP20IDv2L2
              1, _
              1 _
         }
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_5_WVOT, BlockIDType.Block_1, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_5_WVOT, BlockIDType.Block_1, Loc.ToList, Len.ToList)
     End Sub
     ''' <summary>
     ''' Layout of NHSO Block_1 version 2, packed from byte 4 with no gaps. Example: NHSO_Privilege
@@ -841,7 +841,7 @@ Public Class CardJTOP20IDv2L2
              9, _
              80 _
         }
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_6_NHSO, BlockIDType.Block_1, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_6_NHSO, BlockIDType.Block_1, Loc.ToList, Len.ToList)
     End Sub
     ''' <summary>
     ''' Layout of MOA Block_1 version 2, packed from byte 4 with no gaps. Nine single fields come
@@ -1117,7 +1117,7 @@ Public Class CardJTOP20IDv2L2
              8, _
              2 _
         }
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_7_MOA, BlockIDType.Block_1, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_7_MOA, BlockIDType.Block_1, Loc.ToList, Len.ToList)
     End Sub
     ''' <summary>
     ''' Layout of MOD Block_1 version 1, packed from byte 4 with no gaps. Example: MOD_PID is 4 to
@@ -1227,7 +1227,7 @@ Public Class CardJTOP20IDv2L2
              8, _
              8 _
         }
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_8_MOD, BlockIDType.Block_1, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_8_MOD, BlockIDType.Block_1, Loc.ToList, Len.ToList)
     End Sub
     ''' <summary>
     ''' Layout of NEP Block_1 version 1, packed from byte 4 with no gaps. Each NEP_DTn is a 1-byte
@@ -1305,7 +1305,7 @@ Public Class CardJTOP20IDv2L2
              25, _
              1 _
         }
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_9_NEP, BlockIDType.Block_1, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_9_NEP, BlockIDType.Block_1, Loc.ToList, Len.ToList)
     End Sub
     ''' <summary>
     ''' Layout of NEP Block_1 version 2. The first twenty entries match version 1 exactly. NEP_DT7
@@ -1388,7 +1388,7 @@ Public Class CardJTOP20IDv2L2
              1, _
              8 _
         }
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_9_NEP, BlockIDType.Block_1, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_9_NEP, BlockIDType.Block_1, Loc.ToList, Len.ToList)
     End Sub
 
     ''' <summary>
@@ -1529,7 +1529,7 @@ Public Class CardJTOP20IDv2L2
              8, _
              8 _
         }
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_10_MOE, BlockIDType.Block_1, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_10_MOE, BlockIDType.Block_1, Loc.ToList, Len.ToList)
     End Sub
     ''' <summary>
     ''' Layout of MOE Block_1 version 2. It has eight records of 137 bytes each, packed from byte 4:
@@ -1697,7 +1697,7 @@ Public Class CardJTOP20IDv2L2
             8, _
             8 _
         }
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_10_MOE, BlockIDType.Block_1, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_10_MOE, BlockIDType.Block_1, Loc.ToList, Len.ToList)
     End Sub
     ''' <summary>
     ''' Layout of MOI5 Block_1 version 1. HID_Public (11 bytes at 4) and Address_Public (160 bytes
@@ -1723,7 +1723,7 @@ Public Class CardJTOP20IDv2L2
              160, _
              8 _
         }
-        _DataDic.Append(FieldList.ToList, AppletIDType.Applet_11_MOI5, BlockIDType.Block_1, Loc.ToList, Len.ToList)
+        _DataDic.Append(New List(Of UInteger)(FieldList), AppletIDType.Applet_11_MOI5, BlockIDType.Block_1, Loc.ToList, Len.ToList)
     End Sub
 #End Region
 

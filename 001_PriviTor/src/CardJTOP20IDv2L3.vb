@@ -301,7 +301,7 @@ Public Class CardJTOP20IDv2L3
                 VersionDic.Add(BlockIDType.Block_1, Block1Version)
         End Select
         ' ToList returns a new list, so a caller that changes it leaves this table untouched.
-        Return VersionDic(BlockID).ToList(Of UInt16)
+        Return VersionDic(BlockID).ToList
 
     End Function
 

@@ -66,43 +66,43 @@ Public Class DataLayout
         ' blnAllowFutureCardType is True.
         Select Case intCardType
 
-            Case TypeOfCardType.Type_20_Unknown
+            Case CARD_UNKNOWN
                 Throw NewException
 
-            Case TypeOfCardType.Type_21_JCOP_20
+            Case CARD_JCOP_20
                 Throw NewException
 
-            Case TypeOfCardType.Type_22_GXP_PROR3
+            Case CARD_GXP_PROR3
                 Throw NewException
 
-            Case TypeOfCardType.Type_23_ST_DP66_A
+            Case CARD_ST_DP66_A
                 Throw NewException
 
-            Case TypeOfCardType.Type_2_ST
+            Case CARD_ST_DP66_B
                 _CardLayout = New CardST(intCardType, blnIncludePrivate)
 
-            Case TypeOfCardType.Type_26_JCOP_31
+            Case CARD_JCOP_31
                 _CardLayout = New CardJCOP31(intCardType, blnIncludePrivate)
 
-            Case TypeOfCardType.Type_27_JCOP_241
+            Case CARD_JCOP_241
                 _CardLayout = New CardJCOP241(intCardType, blnIncludePrivate)
 
-            Case TypeOfCardType.Type_28_KONA_26CC
+            Case CARD_KONA26CC
                 _CardLayout = New CardKONA26CC(intCardType, blnIncludePrivate)
 
 
-            Case TypeOfCardType.Type_29_JCOP241_R3
+            Case CARD_JCOP241R3
                 _CardLayout = New CardJCOP241R3(intCardType, blnIncludePrivate)
 
 
-            Case TypeOfCardType.Type_30_JTOP_20_ID_v2
+            Case CARD_JTOP20IDv2
                 _CardLayout = New CardJTOP20IDv2(intCardType, blnIncludePrivate)
 
 
-            Case TypeOfCardType.Type_31_JTOP_20_ID_v2_L2
+            Case CARD_JTOP20IDv2L2
                 _CardLayout = New CardJTOP20IDv2L2(intCardType, blnIncludePrivate)
 
-            Case TypeOfCardType.Type_32_JTOP_20_ID_v2_L3
+            Case CARD_JTOP20IDv2L3
                 _CardLayout = New CardJTOP20IDv2L3(intCardType, blnIncludePrivate)
 
                 ' Default
