@@ -1,3 +1,4 @@
+using SELLEZOLibrary.Model;
 using SELLEZOLibrary.Model.privative;
 using SELLEZOLibrary.Model.publics;
 using SELLEZOLibrary.Utils;
@@ -417,10 +418,10 @@ namespace SELLEZOLibrary
 
         #region POP data
         /// <summary>
-        /// Reads the whole 5690-character block from offset 0 and leaves parsing to PopClass;
+        /// Reads the whole 5690-character block from offset 0 and leaves parsing to PeopleData.setData;
         /// AllInfo is not used here.
         /// </summary>
-        public PopClass getPop(bool AllInfo = false)
+        public PeopleData getPop(bool AllInfo = false)
         {
             try { SelectApplet(SCAPI_COM.MOI_AID); }
             catch (SELLEZOException ex) { throw ex; }
@@ -437,8 +438,8 @@ namespace SELLEZOLibrary
                 throw new SELLEZOException(-1, sw1sw2);
             }
 
-            PopClass p = new PopClass();
-            p.setDataInfo(popData);
+            PeopleData p = new PeopleData();
+            p.setData(popData);
             return p;
         }
         #endregion
