@@ -56,12 +56,8 @@ namespace SELLEZOLibrary.Model
                 edob = Tools.getDateEN(dobStr);
                 sex = datas.Substring(225,1).Trim();
                 bp1no = datas.Substring(226,20).Trim();
-                // r_addr and emp_pid overlap: both start at 346, emp_pid being the first 13 chars
-                // of the 100-char block.
-                r_addr = datas.Substring(346,100).Trim();
+                r_addr = datas.Substring(246,100).Trim();
                 emp_pid = datas.Substring(346,13).Trim();
-                // The issue date at 359 lies inside the r_addr block, so those fields share
-                // characters.
                 String dIssueStr = datas.Substring(359,8).Trim();
                 dIssue = Tools.getDateTH(dIssueStr);
                 edIssue = Tools.getDateEN(dIssueStr);
