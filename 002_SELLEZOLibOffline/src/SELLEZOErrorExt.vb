@@ -53,7 +53,7 @@ Public Class SELLEZOErrorExt
             Case 2002
                 Return "ไม่พบบัตรสมาร์ทการ์ดในเครื่องอ่านบัตร"
             Case Else
-                Return String.Format("SCAPI error : [{0}]", RNDOffline.SCAPI_STATUS.GetSCAPIErrText(code))
+                Return String.Format("SCAPI error : [{0}]", New SELLEZOLibrary.SELLEZOException().GetSCAPIErrText(code))
         End Select
     End Function
     Protected Overridable Function SCAPI_SCard_Fail_Msg() As String
@@ -65,7 +65,7 @@ Public Class SELLEZOErrorExt
         Return String.Format("IRIS API error : [code={0}]", code)
     End Function
     Protected Overridable Function PB_API_Error_Msg() As String
-        Return String.Format("PRECISE BIO API error : [{0}]", RNDOffline.SCAPI_STATUS.GetPBErrText(code))
+        Return String.Format("PRECISE BIO API error : [{0}]", New SELLEZOLibrary.SELLEZOException().GetPBErrText(code))
     End Function
     Protected Overridable Function LIB_Error_Msg() As String
         Select Case code

@@ -406,7 +406,7 @@ Public Class SELLEZOOffline
 		' The cached applet is reset so the card applet is always selected again here.
 		_CurrentApplet = CType(255, PriviTor.AppletIDType)
 
-		If Select_Applet(PriviTor.AppletIDType.AppletID_Card_FFFE) = False Then Return (False)
+		If Select_Applet(PriviTor.AppletIDType.Applet_CM) = False Then Return (False)
 
         Dim mat_cert_id As String = New String(" "c, 512)
         Dim card_app_ver As String = New String(" "c, 512)
@@ -429,7 +429,7 @@ Public Class SELLEZOOffline
         Console.WriteLine("#<----- Get_Authorize_PIN2()")
         _error = Nothing
 
-        If Select_Applet(PriviTor.AppletIDType.AppletID_Card_0000) = False Then Return (False)
+        If Select_Applet(PriviTor.AppletIDType.Applet_ADM) = False Then Return (False)
         Dim intAppletState As Integer
         Dim strLaserNo As String = New String(" "c, 512)
         Dim intAuthorize As Integer
@@ -445,7 +445,7 @@ Public Class SELLEZOOffline
             Return (False)
         End If
         ' This needs the applet-state map built by Open_Reader.
-        _AppletState(PriviTor.AppletIDType.AppletID_Card_0000) = CType(intAppletState, AppletStateType)
+        _AppletState(PriviTor.AppletIDType.Applet_ADM) = CType(intAppletState, AppletStateType)
         _AuthCase = CType(intAuthorize, AuthorizeType)
         Dim strCID As String = ""
         ' cert_data is a hex string. It is converted to characters, trimmed of spaces and NULs,
@@ -513,7 +513,7 @@ Public Class SELLEZOOffline
             Case AuthorizeType.Authorize_PIN
                 blnResult = VerifyPIN(ShareDataCase)
 
-            Case AuthorizeType.Authorize_Fingerprint
+            Case AuthorizeType.Authorize_FP
                 blnResult = VerifyFP(ShareDataCase)
 
             Case Else
@@ -607,7 +607,7 @@ Public Class SELLEZOOffline
         _error = Nothing
         _VerifyStatus = VerifyStatusType.Verify_None
 
-		If (Select_Applet(PriviTor.AppletIDType.AppletID_Card_0000) = False) Then Return (False)
+		If (Select_Applet(PriviTor.AppletIDType.Applet_ADM) = False) Then Return (False)
 
 		' The PIN position is always 1.
 		Dim pos As Integer = 1
@@ -684,7 +684,7 @@ Public Class SELLEZOOffline
     Public Function Check_Card_Lock() As Boolean Implements ISMCOffline.Check_Card_Lock
         Console.WriteLine("#<----- Check_Card_Lock()")
 
-        Const AppletID As PriviTor.AppletIDType = PriviTor.AppletIDType.AppletID_Card_0000
+        Const AppletID As PriviTor.AppletIDType = PriviTor.AppletIDType.Applet_ADM
         ' The lock state is refreshed through Get_Authorize_PIN2, which also clears ErrorStatus.
         If (Me.Get_Authorize_PIN2() = False) Then Return (False)
         Console.WriteLine("#-----> Check_Card_Lock() [OK (Applet={0}, State={1})]", AppletID, _AppletState(AppletID))
@@ -695,7 +695,7 @@ Public Class SELLEZOOffline
 		Console.WriteLine("#<----- Switch_Authorize()")
 		_error = Nothing
 
-		If (Select_Applet(PriviTor.AppletIDType.AppletID_Card_0000) = False) Then Return (False)
+		If (Select_Applet(PriviTor.AppletIDType.Applet_ADM) = False) Then Return (False)
 
 		SCAPI_COM.m_card_type = _CardType
 		_rc = SCAPI_OPE.Switch_Authorize(SCAPI_COM.m_card_type, _err_code)
@@ -764,7 +764,7 @@ Public Class SELLEZOOffline
 	Protected Overridable Function VerifyPIN(ByVal ShareDataCase As ShareDataType) As Boolean
 		_VerifyStatus = VerifyStatusType.Verify_None
 
-		If (Select_Applet(PriviTor.AppletIDType.AppletID_Card_0000) = False) Then Return (False)
+		If (Select_Applet(PriviTor.AppletIDType.Applet_ADM) = False) Then Return (False)
 
 		Dim pos As Integer = 1
 		Dim strShareDataCase As Integer = ShareDataCase
@@ -818,7 +818,7 @@ Public Class SELLEZOOffline
 		End If
 		Console.WriteLine("#-----> VerifyFP():MOC_Init() [OK]")
 
-		If Select_Applet(PriviTor.AppletIDType.AppletID_Card_0000) = False Then Return (False)
+		If Select_Applet(PriviTor.AppletIDType.Applet_ADM) = False Then Return (False)
 		Dim PrimaryFP_Option As Integer = _FPOption
 		Dim XFP_Option As Integer = ShareDataCase
 		SCAPI_COM.m_card_type = _CardType
@@ -832,11 +832,11 @@ Public Class SELLEZOOffline
 
 		Dim ReqFPArr(1) As Boolean
 		Select Case _FPOption
-			Case FPOptionType.Option_1_Rightfinger
+			Case FPOptionType.Option_1
 				ReqFPArr(0) = True
-			Case FPOptionType.Option_2_Leftfinger
+			Case FPOptionType.Option_2
 				ReqFPArr(1) = True
-			Case FPOptionType.Option_3_Both
+			Case FPOptionType.Option_1_2
 				ReqFPArr(0) = True : ReqFPArr(1) = True
 			Case Else
 				Throw (New Exception("ไม่ได้กำหนดนิ้วที่ต้องการตรวจสอบ"))
@@ -921,7 +921,7 @@ Public Class SELLEZOOffline
 
 	Protected Overridable Function Get_MatchStatus() As Boolean
 		_MatchStatus = MatchStatusType.Match_None
-		If Select_Applet(PriviTor.AppletIDType.AppletID_Card_0000) = False Then Return (False)
+		If Select_Applet(PriviTor.AppletIDType.Applet_ADM) = False Then Return (False)
 		SCAPI_COM.m_card_type = _CardType
 		Dim intFPIndex As Integer = 0
 		Dim intStatus As Integer = 0
