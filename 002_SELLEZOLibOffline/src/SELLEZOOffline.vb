@@ -346,9 +346,7 @@ Public Class SELLEZOOffline
         Console.WriteLine("#-----> Settings.HandleWrongCard.Unknown : {0}", _Settings.HandleWrongCard.Unknown)
         _error = Nothing
         Dim reader_name As String = ""
-        ' ReaderCase reads Unknown after this point, even if ReaderSelectedIndex set it earlier.
-        ' Setting the index again recomputes it.
-        _ReaderCase = ReaderType.Unknown
+        If _ReaderIndex < 0 Then _ReaderCase = ReaderType.Unknown
         If _ReaderIndex >= 0 Then reader_name = _ReaderList(_ReaderIndex)
         Console.WriteLine("#-----> Reader Name : [{0}]", reader_name)
         Console.WriteLine("#-----> Reader Case : [{0}]", _ReaderCase)
@@ -631,7 +629,7 @@ Public Class SELLEZOOffline
 			End If
 		End If
 		If _rc <> 0 Then
-            _error = New SELLEZOErrorExt(_rc, _err_code, strProcName, 0)
+            _error = New SELLEZOErrorExt(_rc, _err_code, strProcName, lpnTryRemain)
             Console.WriteLine("#-----> {2}() [Fail (rc={0}, err_code={1})]", _rc, _err_code, strProcName)
             _TryRemain = 0
             ' Only 1001 reports remaining tries. Every other failure sets TryRemain to 0.
@@ -728,6 +726,7 @@ Public Class SELLEZOOffline
             _CurrentApplet = AppletID
             _rc = SCAPI_COM.Select_Applet(PriviTor.BaseCard.GetAppletIDConst(AppletID), _err_code)
             If _rc <> 0 Then
+                _CurrentApplet = CType(255, PriviTor.AppletIDType)
                 _error = New SELLEZOErrorExt(_rc, _err_code, "Select_Applet", 0)
 				Console.WriteLine("#-----> Select_Applet({2}) [Fail (rc={0}, err_code={1})]", _rc, _err_code, AppletID)
 				' The unknown-card code 3 replaces the native error only for card type 20 with rc
@@ -784,7 +783,7 @@ Public Class SELLEZOOffline
 			End If
 		End If
         If _rc <> 0 Then
-            ' Unlike Change_PIN, the remaining-try count is also stored in the error object.
+            ' As in Change_PIN, the remaining-try count is also stored in the error object.
             _error = New SELLEZOErrorExt(_rc, _err_code, strProcName, lpnTryRemain)
             Console.WriteLine("#-----> {2}() [Fail (rc={0}, err_code={1})]", _rc, _err_code, strProcName)
             _TryRemain = 0

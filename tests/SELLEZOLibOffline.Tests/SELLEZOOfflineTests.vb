@@ -110,8 +110,11 @@ Public Class SELLEZOOfflineTests
             Next
             Assert.Equal({ReaderType.Unknown, ReaderType.Other, ReaderType.Precise, ReaderType.IRIS}, cases.ToArray())
             Assert.Throws(Of Exception)(Sub() api.ReaderSelectedIndex = 3)
-            api.ReaderSelectedIndex = 2
-            Assert.True(api.Open_Reader())
+            For i As Integer = 0 To 2
+                api.ReaderSelectedIndex = i
+                Assert.True(api.Open_Reader())
+                Assert.Equal(cases(i + 1), api.ReaderCase)
+            Next
             Assert.Equal(30, api.CardType)
         End Using
     End Sub
@@ -196,9 +199,11 @@ Public Class SELLEZOOfflineTests
         Using api As ISMCOffline = Opened()
             Assert.True(api.Check_Applet_Lock(AppletIDType.Applet_1_MOI))
             Assert.Equal(AppletStateType.State_Locked, api.AppletState(AppletIDType.Applet_1_MOI))
-            Assert.False(api.Check_Applet_Lock(AppletIDType.Applet_7_MOA))
-            Assert.Equal(1101, api.ErrorStatus.code)
-            Assert.Equal(CannotReadMsg, api.ErrorStatus.GetErrorMsg())
+            For i As Integer = 1 To 2
+                Assert.False(api.Check_Applet_Lock(AppletIDType.Applet_7_MOA))
+                Assert.Equal(1101, api.ErrorStatus.code)
+                Assert.Equal(CannotReadMsg, api.ErrorStatus.GetErrorMsg())
+            Next
         End Using
     End Sub
 
@@ -346,6 +351,12 @@ Public Class SELLEZOOfflineTests
         Using api As ISMCOffline = Authorized()
             Assert.False(api.Change_PIN())
             Assert.Equal(VerifyStatusType.Verify_5_PIN_Not_Match, api.VerifyStatus)
+        End Using
+        Card("typed_pin=9999", "typed_new_pin=5678", "typed_new_pin_again=5678")
+        Using api As ISMCOffline = Authorized()
+            Assert.False(api.Change_PIN())
+            Assert.Equal({VerifyStatusType.Verify_1_Fail, 2}, {CObj(api.VerifyStatus), api.TryRemain})
+            Assert.Equal("รหัสลับไม่ถูกต้อง (เหลือสิทธิ 2 ครั้ง)", api.ErrorStatus.GetErrorMsg())
         End Using
         Card("pinbox.cur=1234", "pinbox.new1=4321", "pinbox.new2=4321")
         Dim s As New Settings With {.UsePINBox = True}
