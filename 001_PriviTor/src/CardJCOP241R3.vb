@@ -322,7 +322,7 @@ Public Class CardJCOP241R3
                 BlockVers.Add(BlockIDType.Block_1, Block1_Vers)
 
             Case AppletIDType.Applet_10_MOE
-                Dim Block1_Vers() As UShort = New UShort() {1}
+                Dim Block1_Vers() As UShort = New UShort() {1, 2}
                 BlockVers.Add(BlockIDType.Block_1, Block1_Vers)
 
             Case AppletIDType.Applet_11_MOI5

@@ -202,7 +202,7 @@ Public Class CardJCOP31
             Case AppletIDType.Applet_9_NEP
                 BlockVerDic.Add(BlockIDType.Block_1, New UInt16() {1, 2})
             Case AppletIDType.Applet_10_MOE
-                BlockVerDic.Add(BlockIDType.Block_1, New UInt16() {1})
+                BlockVerDic.Add(BlockIDType.Block_1, New UInt16() {1, 2})
             Case AppletIDType.Applet_11_MOI5
                 BlockVerDic.Add(BlockIDType.Block_1, New UInt16() {1})
         End Select

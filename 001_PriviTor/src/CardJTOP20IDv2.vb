@@ -345,8 +345,8 @@ Public Class CardJTOP20IDv2
                 dic.Add(BlockIDType.Block_1, v0001_0002)
                 ' --------------------------------------------------------------------------------------------------------- <<< NEP
             Case AppletIDType.Applet_10_MOE
-                Dim v0001 As UInt16() = New UInt16() {&H1}
-                dic.Add(BlockIDType.Block_1, v0001)
+                Dim v0001_0002 As UInt16() = New UInt16() {&H1, &H2}
+                dic.Add(BlockIDType.Block_1, v0001_0002)
                 ' --------------------------------------------------------------------------------------------------------- <<< MOE
             Case AppletIDType.Applet_11_MOI5
                 Dim v0001 As UInt16() = New UInt16() {&H1}

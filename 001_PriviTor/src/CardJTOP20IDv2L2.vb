@@ -365,7 +365,7 @@ Public Class CardJTOP20IDv2L2
                 result.Add(BlockIDType.Block_1, Block1_Versions)
 
             Case AppletIDType.Applet_10_MOE
-                Dim Block1_Versions() As UShort = {1}
+                Dim Block1_Versions() As UShort = {1, 2}
                 result.Add(BlockIDType.Block_1, Block1_Versions)
 
             Case AppletIDType.Applet_11_MOI5

@@ -294,7 +294,7 @@ Public Class CardJTOP20IDv2L3
                 Dim Block1Version As UInt16() = {1, 2}
                 VersionDic.Add(BlockIDType.Block_1, Block1Version)
             Case AppletIDType.Applet_10_MOE
-                Dim Block1Version As UInt16() = {1}
+                Dim Block1Version As UInt16() = {1, 2}
                 VersionDic.Add(BlockIDType.Block_1, Block1Version)
             Case AppletIDType.Applet_11_MOI5
                 Dim Block1Version As UInt16() = {1}

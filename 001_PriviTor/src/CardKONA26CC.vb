@@ -300,7 +300,7 @@ Public Class CardKONA26CC
                 dicVer.Add(BlockIDType.Block_1, MOI_Block0)
 
             Case AppletIDType.Applet_10_MOE
-                Dim MOI_Block0() As UShort = {1}
+                Dim MOI_Block0() As UShort = {1, 2}
                 dicVer.Add(BlockIDType.Block_1, MOI_Block0)
 
             Case AppletIDType.Applet_11_MOI5

@@ -81,6 +81,21 @@ Public Class DataLayoutTests
     End Sub
 
     <Fact>
+    Public Sub EveryLayoutSetDataLayoutKnowsIsListed()
+        For Each code As Integer In {24, 26, 27, 28, 29, 30, 31, 32}
+            Dim layout As New DataLayout(code, False, True)
+            For Each applet In layout.BlockVersionList
+                For Each block In applet.Value
+                    For version As UShort = 0 To 15
+                        Assert.True(block.Value.Contains(version) = New DataLayout(code).SetDataLayout(applet.Key, block.Key, version),
+                                    String.Format("card {0} {1} {2} version {3}", code, applet.Key, block.Key, version))
+                    Next
+                Next
+            Next
+        Next
+    End Sub
+
+    <Fact>
     Public Sub AppletIDConstGivesTheAID()
         Dim layout As New DataLayout(CARD_JTOP20IDv2L3)
         Assert.Equal("434D", layout.GetAppletIDConst(AppletIDType.Applet_CM))
