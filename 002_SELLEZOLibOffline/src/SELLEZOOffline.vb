@@ -540,6 +540,7 @@ Public Class SELLEZOOffline
 		Dim intFPStatus, intFPRemainedMilisecond, intQuility As Integer
 		Dim blnFPGooded As Boolean = False
 		Dim MOC_RetCode As Integer
+		Dim LastFrame As Image = Nothing
 
 		FileName = FileIO.FileSystem.GetTempFileName()
 		' The loop ends at a deadline. Without capture info it is ShowTimeSec from now. With
@@ -556,6 +557,7 @@ Public Class SELLEZOOffline
 			If _rc <> 0 Then
 				_error = New SELLEZOErrorExt(_rc, _err_code, "MOC_ShowImageFile", 0)
 				Console.WriteLine("#-----> MOC_ShowImageFile() [Fail (rc={0}, err_code={1})]", _rc, _err_code)
+				If FileIO.FileSystem.FileExists(FileName) Then FileIO.FileSystem.DeleteFile(FileName)
 				Return (False)
 			End If
 			If FileIO.FileSystem.FileExists(FileName) Then
@@ -565,7 +567,10 @@ Public Class SELLEZOOffline
 				Using img_info As New System.IO.FileStream(FileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 					' SetFPControl must have been called since the last Open_Reader. Otherwise
 					' _PictureBoxControl is Nothing here.
+					' Only the frames this loop shows are disposed; the caller's own image is left alone.
 					Me._PictureBoxControl.Image = Image.FromStream(img_info)
+					If LastFrame IsNot Nothing Then LastFrame.Dispose()
+					LastFrame = Me._PictureBoxControl.Image
 					' The loop blocks the calling thread, so Refresh is what makes each frame
 					' paint. This must run on the thread that owns the PictureBox.
 					Me._PictureBoxControl.Refresh()
