@@ -60,17 +60,18 @@ namespace SELLEZOLibrary.Utils
         }
 
         /// <summary>
-        /// Shrinks the font in 0.5-point steps until the text fits the label width. Each step
-        /// creates a new Font and the old ones are not disposed.
+        /// Shrinks the font in 0.5-point steps until the text fits the label width, and stops at
+        /// the last step above zero points. The fonts it replaces are disposed, but not the
+        /// label's own font.
         /// </summary>
         public static void autoFontScal(ref Label label1)
         {
-            while (label1.Width < TextRenderer.MeasureText(label1.Text,
-                                                       new Font(label1.Font.FontFamily,
-                                                                label1.Font.Size,
-                                                                label1.Font.Style)).Width)
+            Font original = label1.Font;
+            while (label1.Font.Size > 0.5f && label1.Width < TextRenderer.MeasureText(label1.Text, label1.Font).Width)
             {
-                label1.Font = new Font(label1.Font.FontFamily, label1.Font.Size - 0.5f, label1.Font.Style);
+                Font old = label1.Font;
+                label1.Font = new Font(old.FontFamily, old.Size - 0.5f, old.Style);
+                if (old != original) { old.Dispose(); }
             }
         }
 
@@ -94,8 +95,7 @@ namespace SELLEZOLibrary.Utils
         }
 
         /// <summary>
-        /// Replaces blank string properties with "-". The first non-string or null property stops
-        /// processing, so later properties are left unchanged.
+        /// Replaces blank string properties with "-". Non-string and null properties are skipped.
         /// </summary>
         public static T ConvertSpaceDataToDash<T>(T obj)
         {
@@ -109,8 +109,8 @@ namespace SELLEZOLibrary.Utils
                     string str = (string)prop.GetValue(obj, null);
                     if (str.Trim() == "") { prop.SetValue(obj, "-", null); }
                 }
-                catch (System.InvalidCastException) { return obj; }
-                catch (System.NullReferenceException) { return obj; }
+                catch (System.InvalidCastException) { continue; }
+                catch (System.NullReferenceException) { continue; }
             }
 
             return obj;
