@@ -101,77 +101,72 @@ namespace SELLEZOLibrary
 
         public const short SCAPI_STATUS_NO_LICENSE_MANAGER = 9001;
 
-        /// <summary>
-        /// unchecked is needed because 0x6F02 and the values after it are written as int literals.
-        /// The ones from 0x8000 up would not fit in a short without it; these smaller ones still
-        /// need the cast.
-        /// </summary>
-        public const short SW_WRONG_ALGORITHM = unchecked((short)0x6F02);
+        public const short SW_WRONG_ALGORITHM = 0x6F02;
 
-        public const short SW_WRONG_RANDOM = unchecked((short)0x6F03);
+        public const short SW_WRONG_RANDOM = 0x6F03;
 
-        public const short SW_WRONG_SAM_TYPE = unchecked((short)0x6F04);
+        public const short SW_WRONG_SAM_TYPE = 0x6F04;
 
-        public const short SW_SEED_LOCKED = unchecked((short)0x6F05);
+        public const short SW_SEED_LOCKED = 0x6F05;
 
-        public const short SW_SEED_NOT_LOCKED = unchecked((short)0x6F06);
+        public const short SW_SEED_NOT_LOCKED = 0x6F06;
 
-        public const short SW_RANDOM_NOT_AVAILABLE = unchecked((short)0x6F07);
+        public const short SW_RANDOM_NOT_AVAILABLE = 0x6F07;
 
-        public const short SW_NOT_AVAILABLE = unchecked((short)0x6F08);
+        public const short SW_NOT_AVAILABLE = 0x6F08;
 
-        public const short SW_NOT_SUPPORTED = unchecked((short)0x6F09);
+        public const short SW_NOT_SUPPORTED = 0x6F09;
 
-        public const short SW_KEY_NOT_AVAILABLE = unchecked((short)0x6F0A);
+        public const short SW_KEY_NOT_AVAILABLE = 0x6F0A;
 
-        public const short SW_KEY_INCORRECT = unchecked((short)0x6F0B);
+        public const short SW_KEY_INCORRECT = 0x6F0B;
 
-        public const short SW_GEN_PKI_KEY_FAILED = unchecked((short)0x6F0C);
+        public const short SW_GEN_PKI_KEY_FAILED = 0x6F0C;
 
-        public const short SW_SIGN_FAILED = unchecked((short)0x6F0D);
+        public const short SW_SIGN_FAILED = 0x6F0D;
 
-        public const short SW_VERIFY_FAILED = unchecked((short)0x6F0E);
+        public const short SW_VERIFY_FAILED = 0x6F0E;
 
-        public const short SW_NOT_MATCH = unchecked((short)0x6F0F);
+        public const short SW_NOT_MATCH = 0x6F0F;
 
-        public const short SW_LOADFILE_NOT_AVAILABLE = unchecked((short)0x6F10);
+        public const short SW_LOADFILE_NOT_AVAILABLE = 0x6F10;
 
-        public const short SW_INSTALL_NOT_AVAILABLE = unchecked((short)0x6F11);
+        public const short SW_INSTALL_NOT_AVAILABLE = 0x6F11;
 
-        public const short SW_APP_NOT_AVAILABLE = unchecked((short)0x6F12);
+        public const short SW_APP_NOT_AVAILABLE = 0x6F12;
 
-        public const short SW_ALGO_NOT_AVAILABLE = unchecked((short)0x6F13);
+        public const short SW_ALGO_NOT_AVAILABLE = 0x6F13;
 
-        public const short SW_PIN_NOT_AVAILABLE = unchecked((short)0x6F1A);
+        public const short SW_PIN_NOT_AVAILABLE = 0x6F1A;
 
-        public const short SW_CARD_NOT_SUPPORTED = unchecked((short)0x6F20);
+        public const short SW_CARD_NOT_SUPPORTED = 0x6F20;
 
-        public const short SW_NOT_ENABLED = unchecked((short)0x6F99);
+        public const short SW_NOT_ENABLED = 0x6F99;
 
-        public const short SW_SERVICE_NOT_AVAILABLE = unchecked((short)0x6AF1);
+        public const short SW_SERVICE_NOT_AVAILABLE = 0x6AF1;
 
-        public const short SW_SERVICE_NOT_SUPPORTED = unchecked((short)0x6AF2);
+        public const short SW_SERVICE_NOT_SUPPORTED = 0x6AF2;
 
-        public const short SW_SERVICE_NOT_ENABLED = unchecked((short)0x6AF3);
+        public const short SW_SERVICE_NOT_ENABLED = 0x6AF3;
 
-        public const short SW_SERVICE_NOT_AUTHENTICATED = unchecked((short)0x6AF4);
+        public const short SW_SERVICE_NOT_AUTHENTICATED = 0x6AF4;
 
         /// <summary>
         /// These SAS codes share their numeric range with PB_ and SCAPI_ codes read as decimal
         /// (0x1001 is 4097), so a status means something only together with the return code that
         /// selects the lookup.
         /// </summary>
-        public const short SAS_STATUS_REQUEST_FAILED = unchecked((short)0x1001);
+        public const short SAS_STATUS_REQUEST_FAILED = 0x1001;
 
-        public const short SAS_STATUS_INVALID_MESSAGE = unchecked((short)0x1002);
+        public const short SAS_STATUS_INVALID_MESSAGE = 0x1002;
 
-        public const short SAS_STATUS_ALGO_NOT_AVAILABLE = unchecked((short)0x1004);
+        public const short SAS_STATUS_ALGO_NOT_AVAILABLE = 0x1004;
 
-        public const short SAS_STATUS_AUTHEN_FAILED = unchecked((short)0x1010);
+        public const short SAS_STATUS_AUTHEN_FAILED = 0x1010;
 
-        public const short SAS_STATUS_KEY_NOT_AVAILABLE = unchecked((short)0x100A);
+        public const short SAS_STATUS_KEY_NOT_AVAILABLE = 0x100A;
 
-        public const short SAS_STATUS_VERIFY_FAILED = unchecked((short)0x100E);
+        public const short SAS_STATUS_VERIFY_FAILED = 0x100E;
 
         /// <summary>
         /// The PB codes 51 to 54 lie outside the PB_E_INTERNAL_MIN..MAX range, so GetPBErrText must
@@ -227,26 +222,26 @@ namespace SELLEZOLibrary
             {
                 // APDU_ERROR equals SCAPI_FAILED (-1), so a generic SCAPI failure also goes
                 // through the SCAPI status table.
-                case (int)APDU_ERROR:
+                case APDU_ERROR:
                     error_detail = "[" + error_status + "] : SCAPI error : " + GetSCAPIErrText(error_status);
                     break;
-                case (int)SCAPI_SCARD_FAILED:
+                case SCAPI_SCARD_FAILED:
                     // Hex output, for example 0x80100069 formats as "80100069". A negative int
                     // prints its two's-complement digits.
                     error_detail = "[" + error_status + "] : SCard error : 0x" + string.Format("{0:X}", error_status);
                     break;
                 // IRIS_API_ERROR equals SCAPI_BRC100T_FAILED (-4), so both return codes get the
                 // IRIS label.
-                case (int)IRIS_API_ERROR:
+                case IRIS_API_ERROR:
                     error_detail = "[" + error_status + "] : IRIS API error : " + Convert.ToString(error_status);
                     break;
-                case (int)PB_API_ERROR:
+                case PB_API_ERROR:
                     error_detail = "[" + error_status + "] : PRECISE BIO API error : " + GetPBErrText(error_status);
                     break;
-                case (int)SAS_FAILED:
+                case SAS_FAILED:
                     error_detail = "[" + error_status + "] : SAS error : " + GetSASErrText(error_status);
                     break;
-                case (int)APC_FAILED:
+                case APC_FAILED:
                     error_detail = "[" + error_status + "] : APC error : " + Convert.ToString(error_status);
                     break;
                 // SCAPI_BIOCARDAPI_FAILED (-3), 0 and any unlisted code land here and show the raw
@@ -267,7 +262,7 @@ namespace SELLEZOLibrary
             string errText = "";
             switch (status)
             {
-                // The short constants widen to int; the negative SW_ values such as 0x6F02 stay
+                // The short constants widen to int; the SW_ values such as 0x6F02 stay
                 // positive because they are below 0x8000.
                 case SAS_STATUS_REQUEST_FAILED:
                     errText = "REQUEST FAILED";

@@ -89,23 +89,21 @@ namespace SELLEZOLibrary
         {
             try
             {
-                int sam_slot = 0;
-                int iResult = 0;
-                iResult = SCAPI_COM.OpenReader(ref reader, ref sam_slot);
+                int sw = 0;
+                int iResult = SCAPI_COM.OpenReader(ref reader, ref sw);
                 if (iResult != SCAPI_SUCCESS)
                 {
-                    throw new SELLEZOException(iResult, sam_slot);
+                    throw new SELLEZOException(iResult, sw);
                 }
                 int attempt = 0;
-                // Reset because OpenReader may have written sam_slot, and the status call reuses
-                // it as an output.
-                sam_slot = 0;
-                iResult = 0;
+                // Reset because OpenReader may have written sw, and the status call reuses it as
+                // an output.
+                sw = 0;
                 int card_type = 100;
-                iResult = SCAPI_COM.GetCardStatus(ref atr, ref atr_len, card_type, ref attempt, ref sam_slot);
+                iResult = SCAPI_COM.GetCardStatus(ref atr, ref atr_len, card_type, ref attempt, ref sw);
                 if (iResult != SCAPI_SUCCESS)
                 {
-                    throw new SELLEZOException(iResult, sam_slot);
+                    throw new SELLEZOException(iResult, sw);
                 }
                 atr = atr.Trim();
 
@@ -174,7 +172,7 @@ namespace SELLEZOLibrary
 
                 int iSw1Sw2 = 0;
                 string data = new string(' ', 13);
-                int iResult = SCAPI_OPE.ReadData(0,
+                int iResult = SCAPI_OPE.ReadData(DATA_BLOCK_MOI_1,
                     4,
                     13,
                     ref data,
@@ -207,7 +205,7 @@ namespace SELLEZOLibrary
 
                 int iSw1Sw2 = 0;
                 string data = new string(' ', 100);
-                int iResult = SCAPI_OPE.ReadData(0,
+                int iResult = SCAPI_OPE.ReadData(DATA_BLOCK_MOI_1,
                     17,
                     100,
                     ref data,
@@ -243,7 +241,7 @@ namespace SELLEZOLibrary
             {
                 SelectApplet(SCAPI_COM.ADM_AID);
 
-                string card_id = new string(' ', 16); ;
+                string card_id = new string(' ', 16);
                 string card_exp_date = new string(' ', 20);
                 string card_approve_info = new string(' ', 20);
                 string card_vendor_id = new string(' ', 20);
@@ -315,9 +313,9 @@ namespace SELLEZOLibrary
                 // any other failure throws, so 0 is returned on success.
                 int iResult = SCAPI_OPE.VerifyPIN(SCAPI_OPE.PIN_ID_2, SHARE_DATA_MOI, ref retryCount, ref sw);
 
-                if ((iResult != SCAPI_SUCCESS) && (sw != 1003))
+                if ((iResult != SCAPI_SUCCESS) && (sw != SELLEZOException.SCAPI_STATUS_NO_PERMIT_FROM_CARD_HOLDER))
                 {
-                    if (sw == 1001) { return retryCount; }
+                    if (sw == SELLEZOException.SCAPI_STATUS_INCORRECT_PIN) { return retryCount; }
                     else
                     {
                         throw new SELLEZOException(iResult, sw);
@@ -359,7 +357,7 @@ namespace SELLEZOLibrary
                 {
                     throw new SELLEZOException(iResult, sw);
                 }
-                if (result != 1) //ตรวจ 1 ตรงกัน 0 ไม่ตรงกัน
+                if (result != MATCH_STATUS_MATCH) //ตรวจ 1 ตรงกัน 0 ไม่ตรงกัน
                 {
                     throw new SELLEZOException("Not Match on Card");
                 }
@@ -397,9 +395,8 @@ namespace SELLEZOLibrary
         public static string Bin2Str(string BinIn)
         {
             string result = "";
-            String Bin2Str = BinIn;
 
-            char[] values = Bin2Str.ToCharArray();
+            char[] values = BinIn.ToCharArray();
             char letter;
             string letter_for;
             for (int i = 0; i < values.Length; i++)
@@ -429,13 +426,13 @@ namespace SELLEZOLibrary
             string popData = new string(' ', 5690);
             int sw1sw2 = 0;
 
-            int result = SCAPI_OPE.ReadData(0, 0, 5690, ref popData, ref sw1sw2);
+            int result = SCAPI_OPE.ReadData(DATA_BLOCK_MOI_1, 0, 5690, ref popData, ref sw1sw2);
 
             // Any non-zero result is reported as -1 with the status word, so the native result
             // code is lost.
-            if (result != 0)
+            if (result != SCAPI_SUCCESS)
             {
-                throw new SELLEZOException(-1, sw1sw2);
+                throw new SELLEZOException(SELLEZOException.SCAPI_FAILED, sw1sw2);
             }
 
             PeopleData p = new PeopleData();

@@ -11,9 +11,9 @@ namespace SELLEZOLibrary.Model.privative
     {
 
         string _version;
-        string _cardID;
+        string _houseID;
         string _address;
-        string _provinceCode;
+        string _rcode;
         string _nationality;
         string _religion;
         string _father_cardID;
@@ -41,12 +41,12 @@ namespace SELLEZOLibrary.Model.privative
         {
             get
             {
-                return _cardID;
+                return _houseID;
             }
 
             set
             {
-                _cardID = value;
+                _houseID = value;
             }
         }
         public string address
@@ -65,12 +65,12 @@ namespace SELLEZOLibrary.Model.privative
         {
             get
             {
-                return _provinceCode;
+                return _rcode;
             }
 
             set
             {
-                _provinceCode = value;
+                _rcode = value;
             }
         }
         public string nation

@@ -81,7 +81,7 @@ namespace SELLEZOLibrary.Model.publics
                 ibuff += intLen[5];
                 this.list_education_info.Add(ei);
             }            
-            this.MOE_Update = Tools.getDateTH(datas.Substring(0 + 1100, 8));
+            this.MOE_Update = Tools.getDateTH(datas.Substring(1100, 8));
         }
 
         public class EducationInfo

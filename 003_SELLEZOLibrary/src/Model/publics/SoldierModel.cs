@@ -51,7 +51,7 @@ namespace SELLEZOLibrary.Model.publics
             // Spaces split the 13-digit ID as 1-4-5-2-1. Each insert shifts later positions, so
             // the offsets 1, 6, 12, 15 apply to the growing string: "1234567890123" becomes "1
             // 2345 67890 12 3". Changing the order breaks the grouping.
-            MOD_PID = datas.Substring(4, 13).Insert(1, " ").Insert(6, " ").Insert(12," ").Insert(15, " "); ;
+            MOD_PID = datas.Substring(4, 13).Insert(1, " ").Insert(6, " ").Insert(12," ").Insert(15, " ");
             // Dates are passed untrimmed, unlike PeopleData, so padding reaches getDateTH as is.
             MOD_RegisDate  =Tools.getDateTH(datas.Substring(17,8));
             MOD_AddrHNo = datas.Substring(25,30);
