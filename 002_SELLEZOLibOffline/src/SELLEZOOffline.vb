@@ -70,7 +70,7 @@ Public Class SELLEZOOffline
     Protected Sub New(settings As Settings)
         _Settings = If(settings, New Settings)
         _OpenReaderStatus = False
-        _CurrentApplet = CType(255, PriviTor.AppletIDType)
+        _CurrentApplet = PriviTor.AppletIDType.Applet_None
         _ReaderIndex = -1
         _ReaderCase = ReaderType.Unknown
         _AuthCase = AuthorizeType.Authorize_None
@@ -351,7 +351,7 @@ Public Class SELLEZOOffline
         Console.WriteLine("#-----> Reader Name : [{0}]", reader_name)
         Console.WriteLine("#-----> Reader Case : [{0}]", _ReaderCase)
         _CardType = 0
-        _CurrentApplet = CType(255, PriviTor.AppletIDType)
+        _CurrentApplet = PriviTor.AppletIDType.Applet_None
         _AuthCase = AuthorizeType.Authorize_None
         _FPOption = FPOptionType.Option_None
         ' Open_Reader clears the PIN-box IDs, the FP option and the picture box.
@@ -366,11 +366,10 @@ Public Class SELLEZOOffline
             _error = New SELLEZOErrorExt(_rc, _err_code, "Open_Reader", 0)
             Console.WriteLine("#-----> Open_Reader() [Fail (rc={0}, err_code={1})]", _rc, _err_code)
             ' A return code of -2 with Reverse handling on is replaced by the class's own code.
-            ' -32768 marks errors raised here rather than by the native layer. The second value is
-            ' 1 for an unparsable block version, 2 for a reverse card and 3 for an unknown card.
+            ' SMCLIB_FAILED marks errors raised here rather than by the native layer.
             If _Settings.HandleWrongCard.Reverse Then
                 If _rc = -2 Then
-                    _error = New SELLEZOErrorExt(-32768, 2, "Open_Reader", 0)
+                    _error = New SELLEZOErrorExt(SELLEZOErrorExt.SMCLIB_FAILED, SELLEZOErrorExt.SMCLIB_REVERSE_CARD, "Open_Reader", 0)
                     Console.WriteLine("#-----> Open_Reader() [Found Reverse Card]")
                 End If
             End If
@@ -381,7 +380,7 @@ Public Class SELLEZOOffline
         _CardType = SCAPI_COM.m_card_type
 		' With Unknown handling on and card type 20, the layout and applet-state map are not
 		' rebuilt. They keep what the previous open left, or Nothing on the first open.
-		If Not (_Settings.HandleWrongCard.Unknown = True AndAlso _CardType = 20) Then
+		If Not (_Settings.HandleWrongCard.Unknown = True AndAlso _CardType = PriviTor.CARD_UNKNOWN) Then
 			_DataLayout = New PriviTor.DataLayout(_CardType, _Settings.AcceptFutureCardType)
 			_AppletState = New Dictionary(Of PriviTor.AppletIDType, AppletStateType)
 		End If
@@ -402,7 +401,7 @@ Public Class SELLEZOOffline
 		Console.WriteLine("#<----- Get_Card_Info()")
 		_error = Nothing
 		' The cached applet is reset so the card applet is always selected again here.
-		_CurrentApplet = CType(255, PriviTor.AppletIDType)
+		_CurrentApplet = PriviTor.AppletIDType.Applet_None
 
 		If Select_Applet(PriviTor.AppletIDType.Applet_CM) = False Then Return (False)
 
@@ -525,14 +524,14 @@ Public Class SELLEZOOffline
 	Protected overridable Function Capture_Image() As Boolean
 		Console.WriteLine("#<----- Capture_Image()")
 		If _Settings.FP.GetImageInfo Then
-			Dim dpi_x, dpi_y, img_width, img_height As Integer
-			_rc = SCAPI_MOC.MOC_GetImageInfo(dpi_x, img_width, img_height, dpi_y, _err_code)
+			Dim img_width, img_height, img_dpi, img_size As Integer
+			_rc = SCAPI_MOC.MOC_GetImageInfo(img_width, img_height, img_dpi, img_size, _err_code)
 			If _rc <> 0 Then
 				_error = New SELLEZOErrorExt(_rc, _err_code, "MOC_GetImageInfo", 0)
 				Console.WriteLine("#-----> Capture_Image():MOC_GetImageInfo() [Fail (rc={0}, err_code={1})]", _rc, _err_code)
 				Return (False)
 			End If
-			RaiseEvent FPImageInfo(dpi_x, img_width, img_height, dpi_y)
+			RaiseEvent FPImageInfo(img_width, img_height, img_dpi, img_size)
 		End If
 
 		Dim next_capture_datetime As Date
@@ -600,7 +599,7 @@ Public Class SELLEZOOffline
 	''' Calls through ISMCOffline use MyClass, so they run this class's Capture_Image even when a
 	''' subclass overrides it. Internal calls through Me still reach the override.
 	''' </summary>
-	Private Function IsmcofflineCaptureImage() As Boolean Implements ISMCOffline.Capture_Image
+	Private Function ISMCOffline_Capture_Image() As Boolean Implements ISMCOffline.Capture_Image
 		Return MyClass.Capture_Image()
 	End Function
 
@@ -724,29 +723,30 @@ Public Class SELLEZOOffline
 	End Sub
 
     Protected Overridable Function Select_Applet(ByVal AppletID As PriviTor.AppletIDType) As Boolean
-        If _CurrentApplet = CType(0, PriviTor.AppletIDType) Then _CurrentApplet = CType(255, PriviTor.AppletIDType)
-        ' Applet 0 is never treated as already selected, so every request for it sends the select
-        ' again. The 255 value stands for "nothing selected" and forces a select on the next call.
+        If _CurrentApplet = PriviTor.AppletIDType.Applet_ADM Then _CurrentApplet = PriviTor.AppletIDType.Applet_None
+        ' Applet_ADM is never treated as already selected, so every request for it sends the
+        ' select again. Applet_None stands for "nothing selected" and forces a select on the next
+        ' call.
         If AppletID <> _CurrentApplet Then
             _CurrentApplet = AppletID
             _rc = SCAPI_COM.Select_Applet(PriviTor.BaseCard.GetAppletIDConst(AppletID), _err_code)
             If _rc <> 0 Then
-                _CurrentApplet = CType(255, PriviTor.AppletIDType)
+                _CurrentApplet = PriviTor.AppletIDType.Applet_None
                 _error = New SELLEZOErrorExt(_rc, _err_code, "Select_Applet", 0)
 				Console.WriteLine("#-----> Select_Applet({2}) [Fail (rc={0}, err_code={1})]", _rc, _err_code, AppletID)
-				' The unknown-card code 3 replaces the native error only for card type 20 with rc
-				' -1. Applet 254 needs err_code 1202 for this; every other applet needs 1101.
+				' The unknown-card code replaces the native error only for card type 20 with rc -1.
+				' Applet_CM needs err_code 1202 for this; every other applet needs 1101.
 				If _Settings.HandleWrongCard.Unknown Then
-					If _CardType = 20 AndAlso _rc = -1 Then
+					If _CardType = PriviTor.CARD_UNKNOWN AndAlso _rc = -1 Then
 						Select Case AppletID
-							Case CType(254, PriviTor.AppletIDType)
+							Case PriviTor.AppletIDType.Applet_CM
 								If _err_code = 1202 Then
-									_error = New SELLEZOErrorExt(-32768, 3, "Select_Applet", 0)
+									_error = New SELLEZOErrorExt(SELLEZOErrorExt.SMCLIB_FAILED, SELLEZOErrorExt.SMCLIB_UNKNOWN_CARD, "Select_Applet", 0)
 									Console.WriteLine("#-----> Select_Applet({0}) [Found Unknown Card]", AppletID)
 								End If
 							Case Else
 								If _err_code = 1101 Then
-									_error = New SELLEZOErrorExt(-32768, 3, "Select_Applet", 0)
+									_error = New SELLEZOErrorExt(SELLEZOErrorExt.SMCLIB_FAILED, SELLEZOErrorExt.SMCLIB_UNKNOWN_CARD, "Select_Applet", 0)
 									Console.WriteLine("#-----> Select_Applet({0}) [Found Unknown Card]", AppletID)
 								End If
 						End Select
@@ -761,7 +761,7 @@ Public Class SELLEZOOffline
 	''' <summary>
 	''' Interface calls run this class's Select_Applet, not an override.
 	''' </summary>
-	Private Function ISmcofflineSelectApplet(ByVal AppletID As PriviTor.AppletIDType) As Boolean Implements ISMCOffline.Select_Applet
+	Private Function ISMCOffline_Select_Applet(ByVal AppletID As PriviTor.AppletIDType) As Boolean Implements ISMCOffline.Select_Applet
 		Return MyClass.Select_Applet(AppletID)
 	End Function
 
@@ -771,20 +771,20 @@ Public Class SELLEZOOffline
 		If (Select_Applet(PriviTor.AppletIDType.Applet_ADM) = False) Then Return (False)
 
 		Dim pos As Integer = 1
-		Dim strShareDataCase As Integer = ShareDataCase
+		Dim intShareDataCase As Integer = ShareDataCase
 		SCAPI_COM.m_card_type = _CardType
 		Dim strProcName As String = ""
 		Dim lpnTryRemain As Integer
 		If Not _Settings.UsePINBox Then
 			'Verify PIN
 			strProcName = "Verify_PIN"
-			_rc = SCAPI_OPE.Verify_PIN(SCAPI_COM.m_card_type, pos, strShareDataCase, lpnTryRemain, _err_code)
+			_rc = SCAPI_OPE.Verify_PIN(SCAPI_COM.m_card_type, pos, intShareDataCase, lpnTryRemain, _err_code)
 		Else
 			If _Settings.UsePINBox = True Then
 				'Verify PIN
 				strProcName = "Verify_PIN_OBJ"
 				Dim PINBoxObjID As String = _PINBoxObjID
-				_rc = SCAPI_OPE.Verify_PIN_OBJ(SCAPI_COM.m_card_type, pos, PINBoxObjID, strShareDataCase, lpnTryRemain, _err_code)
+				_rc = SCAPI_OPE.Verify_PIN_OBJ(SCAPI_COM.m_card_type, pos, PINBoxObjID, intShareDataCase, lpnTryRemain, _err_code)
 			End If
 		End If
         If _rc <> 0 Then
@@ -958,7 +958,7 @@ Public Class SELLEZOOffline
 	''' <summary>
 	''' Interface calls run this class's Get_MatchStatus, not an override.
 	''' </summary>
-	Private Function IsmcofflineGetMatchStatus() As Boolean Implements ISMCOffline.Get_MatchStatus
+	Private Function ISMCOffline_Get_MatchStatus() As Boolean Implements ISMCOffline.Get_MatchStatus
 		Return MyClass.Get_MatchStatus()
 	End Function
 
@@ -987,10 +987,10 @@ Public Class SELLEZOOffline
         Dim strBlockVersion As String = ""
         Dim Success As Boolean = False
         Select Case AppletID
-            ' For applet 5 the version is read at offset 21. A non-numeric value there becomes
+            ' For WVOT the version is read at offset 21. A non-numeric value there becomes
             ' "0001", that is version 1. Other applets read at offset 0. Both reads are 4
             ' characters.
-            Case CType(5, PriviTor.AppletIDType)
+            Case PriviTor.AppletIDType.Applet_5_WVOT
                 Success = Me.Read_Data(AppletID, BlockID, 21, 4, strBlockVersion)
                 If Success AndAlso Not IsNumeric(strBlockVersion) Then
                     strBlockVersion = "0001"
@@ -1002,8 +1002,8 @@ Public Class SELLEZOOffline
             ' Example: "0003" gives 3. Text that UShort.TryParse rejects, such as "-1" which
             ' IsNumeric accepts, fails with case 1.
             If Not UShort.TryParse(strBlockVersion, shtBlockVersion) Then
-                _error = New SELLEZOErrorExt(-32768, 1, "GetBlockVersion", 0)
-                Console.WriteLine("#-----> GetBlockVersion() [Fail (case={0})]", 1)
+                _error = New SELLEZOErrorExt(SELLEZOErrorExt.SMCLIB_FAILED, SELLEZOErrorExt.SMCLIB_CANNOT_READ_BLOCK_VERSION, "GetBlockVersion", 0)
+                Console.WriteLine("#-----> GetBlockVersion() [Fail (case={0})]", SELLEZOErrorExt.SMCLIB_CANNOT_READ_BLOCK_VERSION)
                 Return False
             End If
         End If
