@@ -25,29 +25,29 @@ Public MustInherit Class BaseCard
         ' Built once up front but thrown only for codes 20 to 23.
         Dim ex As Exception = New Exception(String.Format("ไม่สามารถใช้งานบัตรชนิดนี้ได้ (Card Type = {0})", intCardType))
         Select Case intCardType
-            Case 20
+            Case CARD_UNKNOWN
                 Throw ex 'Type_1_Jcop
-            Case 21
+            Case CARD_JCOP_20
                 Throw ex 'Type_1_Jcop
-            Case 22
+            Case CARD_GXP_PROR3
                 Throw ex 'Type_1_Jcop
-            Case 23
+            Case CARD_ST_DP66_A
                 Throw ex 'Type_NonSELLEZO
-            Case 24
+            Case CARD_ST_DP66_B
                 _TypeOfCard = TypeOfCardType.Type_2_ST
-            Case 26
+            Case CARD_JCOP_31
                 _TypeOfCard = TypeOfCardType.Type_3_JCOP31
-            Case 27
+            Case CARD_JCOP_241
                 _TypeOfCard = TypeOfCardType.Type_4_JCOP241
-            Case 28
+            Case CARD_KONA26CC
                 _TypeOfCard = TypeOfCardType.Type_5_KONA26CC
-            Case 29
+            Case CARD_JCOP241R3
                 _TypeOfCard = TypeOfCardType.Type_6_JCOP241R3
-            Case 30
+            Case CARD_JTOP20IDv2
                 _TypeOfCard = TypeOfCardType.Type_7_JTOP20IDv2
-            Case 31
+            Case CARD_JTOP20IDv2L2
                 _TypeOfCard = TypeOfCardType.Type_8_JTOP20IDv2L2
-            Case 32
+            Case CARD_JTOP20IDv2L3
                 _TypeOfCard = TypeOfCardType.Type_9_JTOP20IDv2L3
             Case Else
                 _TypeOfCard = TypeOfCardType.Type_9_JTOP20IDv2L3

@@ -248,13 +248,13 @@ Public Class CardJCOP31
 
 #Region "Private Set Layout"
     ''' <summary>
-    ''' RFL, POL and DFL are parallel arrays read by index. Entry i gives one field's id, its start
+    ''' FieldIDs, Offsets and Lengths are parallel arrays read by index. Entry i gives one field's id, its start
     ''' offset and its length, so all three must keep the same count and order. Starts run back to
     ''' back, each one the previous start plus its length: PID at 4 with length 13 puts NameTH at
     ''' 17.
     ''' </summary>
     Private Sub Append_MOI_Block1_v0003()
-        Dim RFL() As DataField_MOI_Block1_v0003 = { _
+        Dim FieldIDs() As DataField_MOI_Block1_v0003 = { _
             DataField_MOI_Block1_v0003.PID, _
             DataField_MOI_Block1_v0003.NameTH, _
             DataField_MOI_Block1_v0003.NameEN, _
@@ -273,24 +273,24 @@ Public Class CardJCOP31
 
         ' No field here starts below offset 4. The block ends at 5671 + 256 = 5927, the end of the
         ' 256-byte sign field.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 17, 117, 217, 225, 226, 246, 346, 359, 367, 375, 377, 5497, 5657, 5671}
 
         ' ImageFace takes 5120 bytes, from 377 to 5497, so every field after it moves if that
         ' length changes.
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
              13, 100, 100, 8, 1, 20, 100, 13, 8, 8, 2, 5120, 160, 14, 256}
 
         ' Every version of this block is appended under the same applet and block, and the version
         ' number itself is not passed.
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                         AppletIDType.Applet_1_MOI, _
                         BlockIDType.Block_1, _
-                        New List(Of UInt32)(POL), _
-                        New List(Of UInt32)(DFL))
+                        New List(Of UInt32)(Offsets), _
+                        New List(Of UInt32)(Lengths))
     End Sub
     Private Sub Append_MOI_Block2_v0003()
-        Dim RFL() As DataField_MOI_Block2_v0003 = { _
+        Dim FieldIDs() As DataField_MOI_Block2_v0003 = { _
             DataField_MOI_Block2_v0003.HID, _
             DataField_MOI_Block2_v0003.Address, _
             DataField_MOI_Block2_v0003.RDescHouse, _
@@ -307,20 +307,20 @@ Public Class CardJCOP31
             DataField_MOI_Block2_v0003.MOI_v0003_Update}
 
         ' The block ends at 745 + 8 = 753, after the 256-byte sign and the 8-byte update field.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 15, 175, 215, 235, 255, 268, 348, 368, 381, 461, 481, 489, 745}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             11, 160, 40, 20, 20, 13, 80, 20, 13, 80, 20, 8, 256, 8}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                        AppletIDType.Applet_1_MOI, _
                        BlockIDType.Block_2, _
-                       New List(Of UInt32)(POL), _
-                       New List(Of UInt32)(DFL))
+                       New List(Of UInt32)(Offsets), _
+                       New List(Of UInt32)(Lengths))
     End Sub
     Private Sub Append_MOI2_Block1_v0003()
-        Dim RFL() As DataField_MOI2_Block1_v0003 = { _
+        Dim FieldIDs() As DataField_MOI2_Block1_v0003 = { _
             DataField_MOI2_Block1_v0003.BornPlace, _
             DataField_MOI2_Block1_v0003.BornDate, _
             DataField_MOI2_Block1_v0003.BornMoveIn, _
@@ -334,20 +334,20 @@ Public Class CardJCOP31
             DataField_MOI2_Block1_v0003.MOI2_Update}
 
         ' MOI2_Update at 819 directly follows the 256-byte sign at 563, and the block ends at 827.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 154, 162, 312, 320, 333, 413, 443, 483, 563, 819}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             150, 8, 150, 8, 13, 80, 30, 40, 80, 256, 8}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                         AppletIDType.Applet_2_MOI2, _
                         BlockIDType.Block_1, _
-                        New List(Of UInt32)(POL), _
-                        New List(Of UInt32)(DFL))
+                        New List(Of UInt32)(Offsets), _
+                        New List(Of UInt32)(Lengths))
     End Sub
     Private Sub Append_MOI3_Block1_v0003()
-        Dim RFL() As DataField_MOI3_Block1_v0003 = { _
+        Dim FieldIDs() As DataField_MOI3_Block1_v0003 = { _
             DataField_MOI3_Block1_v0003.ChangeFNameNo, _
             DataField_MOI3_Block1_v0003.ChangeFNameRCodeDesc, _
             DataField_MOI3_Block1_v0003.ChangeFNameDate, _
@@ -360,20 +360,20 @@ Public Class CardJCOP31
             DataField_MOI3_Block1_v0003.MOI3_Update}
 
         ' The 256-byte sign spans 242 to 498, and the block ends at 498 + 8 = 506.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 15, 55, 63, 123, 134, 174, 182, 242, 498}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             11, 40, 8, 60, 11, 40, 8, 60, 256, 8}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                         AppletIDType.Applet_3_MOI3, _
                         BlockIDType.Block_1, _
-                        New List(Of UInt32)(POL), _
-                        New List(Of UInt32)(DFL))
+                        New List(Of UInt32)(Offsets), _
+                        New List(Of UInt32)(Lengths))
     End Sub
     Private Sub Append_MOI4_Block1_v0003()
-        Dim RFL() As DataField_MOI4_Block1_v0003 = { _
+        Dim FieldIDs() As DataField_MOI4_Block1_v0003 = { _
             DataField_MOI4_Block1_v0003.CoPID, _
             DataField_MOI4_Block1_v0003.CoName, _
             DataField_MOI4_Block1_v0003.MarryDate, _
@@ -386,44 +386,44 @@ Public Class CardJCOP31
             DataField_MOI4_Block1_v0003.MOI4_Update}
 
         ' The 256-byte sign spans 243 to 499, and the block ends at 499 + 8 = 507.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 17, 97, 105, 120, 170, 178, 193, 243, 499}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             13, 80, 8, 15, 50, 8, 15, 50, 256, 8}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                         AppletIDType.Applet_4_MOI4, _
                         BlockIDType.Block_1, _
-                        New List(Of UInt32)(POL), _
-                        New List(Of UInt32)(DFL))
+                        New List(Of UInt32)(Offsets), _
+                        New List(Of UInt32)(Lengths))
 
     End Sub
     ''' <summary>
     ''' Unlike the other layouts, this one starts at offset 0. Its five fields end at 13 + 8 = 21.
     ''' </summary>
     Private Sub Append_WVOT_Block1_v0001()
-        Dim RFL() As DataField_WVOT_Block1_v0001 = { _
+        Dim FieldIDs() As DataField_WVOT_Block1_v0001 = { _
             DataField_WVOT_Block1_v0001.WVOT_Level, _
             DataField_WVOT_Block1_v0001.WVOT_No, _
             DataField_WVOT_Block1_v0001.WVOT_JoinWar, _
             DataField_WVOT_Block1_v0001.WVOT_Medal, _
             DataField_WVOT_Block1_v0001.WVOT_Update}
 
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
              0, 2, 9, 11, 13}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             2, 7, 2, 2, 8}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                         AppletIDType.Applet_5_WVOT, _
                         BlockIDType.Block_1, _
-                        New List(Of UInt32)(POL), _
-                        New List(Of UInt32)(DFL))
+                        New List(Of UInt32)(Offsets), _
+                        New List(Of UInt32)(Lengths))
     End Sub
     Private Sub Append_WVOT_Block1_v0002()
-        Dim RFL() As DataField_WVOT_Block1_v0002 = { _
+        Dim FieldIDs() As DataField_WVOT_Block1_v0002 = { _
             DataField_WVOT_Block1_v0002.WVOT_Level, _
             DataField_WVOT_Block1_v0002.WVOT_No, _
             DataField_WVOT_Block1_v0002.WVOT_JoinWar, _
@@ -437,20 +437,20 @@ Public Class CardJCOP31
 
         ' The first five offsets and lengths match version 1. The new fields start at 25, so bytes
         ' 21 to 24 are mapped by neither version.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             0, 2, 9, 11, 13, 25, 27, 28, 29, 30}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             2, 7, 2, 2, 8, 2, 1, 1, 1, 1}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                         AppletIDType.Applet_5_WVOT, _
                         BlockIDType.Block_1, _
-                        New List(Of UInt32)(POL), _
-                        New List(Of UInt32)(DFL))
+                        New List(Of UInt32)(Offsets), _
+                        New List(Of UInt32)(Lengths))
     End Sub
     Private Sub Append_NHSO_Block1_v0001()
-        Dim RFL() As DataField_NHSO_Block1_v0001 = { _
+        Dim FieldIDs() As DataField_NHSO_Block1_v0001 = { _
             DataField_NHSO_Block1_v0001.NHSO_Privilege, _
             DataField_NHSO_Block1_v0001.NHSO_SubPrivilege, _
             DataField_NHSO_Block1_v0001.NHSO_Hospital1, _
@@ -462,20 +462,20 @@ Public Class CardJCOP31
             DataField_NHSO_Block1_v0001.NHSO_Change}
 
         ' NHSO_Change, the last field, is one byte at 349, so the block ends at 350.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 64, 164, 244, 324, 325, 333, 341, 349}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             60, 100, 80, 80, 1, 8, 8, 8, 1}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                         AppletIDType.Applet_6_NHSO, _
                         BlockIDType.Block_1, _
-                        New List(Of UInt32)(POL), _
-                        New List(Of UInt32)(DFL))
+                        New List(Of UInt32)(Offsets), _
+                        New List(Of UInt32)(Lengths))
     End Sub
     Private Sub Append_NHSO_Block1_v0002()
-        Dim RFL() As DataField_NHSO_Block1_v0002 = { _
+        Dim FieldIDs() As DataField_NHSO_Block1_v0002 = { _
             DataField_NHSO_Block1_v0002.NHSO_Privilege, _
             DataField_NHSO_Block1_v0002.NHSO_SubPrivilege, _
             DataField_NHSO_Block1_v0002.NHSO_Hospital1, _
@@ -497,20 +497,20 @@ Public Class CardJCOP31
 
         ' The first nine entries match version 1 exactly. The nine new fields start at 350, where
         ' version 1 ends (349 + 1).
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 64, 164, 244, 324, 325, 333, 341, 349, 350, 365, 369, 389, 392, 394, 403, 412, 421}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             60, 100, 80, 80, 1, 8, 8, 8, 1, 15, 4, 20, 3, 2, 9, 9, 9, 80}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                         AppletIDType.Applet_6_NHSO, _
                         BlockIDType.Block_1, _
-                        New List(Of UInt32)(POL), _
-                        New List(Of UInt32)(DFL))
+                        New List(Of UInt32)(Offsets), _
+                        New List(Of UInt32)(Lengths))
     End Sub
     Private Sub Append_MOA_Block1_v0001()
-        Dim RFL() As DataField_MOA_Block1_v0001 = { _
+        Dim FieldIDs() As DataField_MOA_Block1_v0001 = { _
             DataField_MOA_Block1_v0001.MOA_Status, _
             DataField_MOA_Block1_v0001.MOA_Name, _
             DataField_MOA_Block1_v0001.MOA_PID, _
@@ -519,24 +519,24 @@ Public Class CardJCOP31
             DataField_MOA_Block1_v0001.MOA_Update}
 
         ' The block ends at 203 + 8 = 211.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 18, 118, 131, 143, 203}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             14, 100, 13, 12, 60, 8}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                         AppletIDType.Applet_7_MOA, _
                         BlockIDType.Block_1, _
-                        New List(Of UInt32)(POL), _
-                        New List(Of UInt32)(DFL))
+                        New List(Of UInt32)(Offsets), _
+                        New List(Of UInt32)(Lengths))
     End Sub
     ''' <summary>
     ''' This is not an extension of version 1. MOA_Name and MOA_PID are gone, MOA_ID moves from 131
     ''' to 5, and MOA_Place shrinks from 60 bytes to 4 bytes at offset 17.
     ''' </summary>
     Private Sub Append_MOA_Block1_v0002()
-        Dim RFL() As DataField_MOA_Block1_v0002 = { _
+        Dim FieldIDs() As DataField_MOA_Block1_v0002 = { _
            DataField_MOA_Block1_v0002.MOA_Status, _
            DataField_MOA_Block1_v0002.MOA_ID, _
            DataField_MOA_Block1_v0002.MOA_Place, _
@@ -626,14 +626,14 @@ Public Class CardJCOP31
         ' Area, Unit, Date, Zone and Certificate. Group k starts at 55 + 40 × (k − 1), so group 10
         ' is at 415. Activity2 then repeats five 18-byte groups of Code, Area and Unit from 455,
         ' and the block ends at 543 + 2 = 545.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 5, 17, 21, 29, 30, 31, 39, 47, 55, 63, 71, 73, 81, 82, 95, 103, 111, 113, 121, 122, 135, 143, 151, _
             153, 161, 162, 175, 183, 191, 193, 201, 202, 215, 223, 231, 233, 241, 242, 255, 263, 271, 273, 281, 282, 295, _
             303, 311, 313, 321, 322, 335, 343, 351, 353, 361, 362, 375, 383, 391, 393, 401, 402, 415, 423, 431, 433, 441, _
             442, 455, 463, 471, 473, 481, 489, 491, 499, 507, 509, 517, 525, 527, 535, 543}
         ' The first row holds the nine leading lengths. Each later run of 8, 8, 2, 8, 1, 13 is one
         ' Activity1 group, and each run of 8, 8, 2 is one Activity2 group.
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             1, 12, 4, 8, 1, 1, 8, 8, 8, _
             8, 8, 2, 8, 1, 13, 8, 8, 2, 8, 1, 13, 8, 8, 2, 8, 1, 13, _
             8, 8, 2, 8, 1, 13, 8, 8, 2, 8, 1, 13, 8, 8, 2, 8, 1, 13, _
@@ -641,15 +641,15 @@ Public Class CardJCOP31
             8, 8, 2, 8, 1, 13, _
             8, 8, 2, 8, 8, 2, 8, 8, 2, 8, 8, 2, 8, 8, 2}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                     AppletIDType.Applet_7_MOA, _
                     BlockIDType.Block_1, _
-                    New List(Of UInt32)(POL), _
-                    New List(Of UInt32)(DFL))
+                    New List(Of UInt32)(Offsets), _
+                    New List(Of UInt32)(Lengths))
 
     End Sub
     Private Sub Append_MOD_Block1_v0001()
-        Dim RFL() As DataField_MOD_Block1_v0001 = { _
+        Dim FieldIDs() As DataField_MOD_Block1_v0001 = { _
             DataField_MOD_Block1_v0001.MOD_PID, _
             DataField_MOD_Block1_v0001.MOD_RegisDate, _
             DataField_MOD_Block1_v0001.MOD_AddrHNo, _
@@ -682,26 +682,26 @@ Public Class CardJCOP31
             DataField_MOD_Block1_v0001.MOD_RetireDate, _
             DataField_MOD_Block1_v0001.MOD_Update}
 
-        ' The row breaks here (18 entries, then 13) do not line up with those in DFL (17, then
+        ' The row breaks here (18 entries, then 13) do not line up with those in Lengths (17, then
         ' 14), so pair entries by index, not by row. The last field, MOD_Update, ends at 522 + 8 =
         ' 530.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 17, 25, 55, 85, 115, 145, 149, 150, 180, 190, 191, 195, 215, 223, 231, 246, 261, _
             274, 284, 334, 384, 392, 422, 430, 460, 490, 498, 506, 514, 522}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             13, 8, 30, 30, 30, 30, 4, 1, 30, 10, 1, 4, 20, 8, 8, 15, 15, _
             13, 10, 50, 50, 8, 30, 8, 30, 30, 8, 8, 8, 8, 8}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                         AppletIDType.Applet_8_MOD, _
                         BlockIDType.Block_1, _
-                        New List(Of UInt32)(POL), _
-                        New List(Of UInt32)(DFL))
+                        New List(Of UInt32)(Offsets), _
+                        New List(Of UInt32)(Lengths))
 
     End Sub
     Private Sub Append_NEP_Block1_v0001()
-        Dim RFL() As DataField_NEP_Block1_v0001 = { _
+        Dim FieldIDs() As DataField_NEP_Block1_v0001 = { _
             DataField_NEP_Block1_v0001.NEP_DisabilityStatus, _
             DataField_NEP_Block1_v0001.NEP_RegdateNEP, _
             DataField_NEP_Block1_v0001.NEP_RegdateNHSO, _
@@ -724,21 +724,21 @@ Public Class CardJCOP31
             DataField_NEP_Block1_v0001.NEP_BDStatus}
 
         ' NEP_BDStatus, one byte at 192, ends the block at 193.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 5, 13, 21, 29, 37, 38, 49, 50, 75, 76, 103, 104, 133, _
             134, 142, 143, 154, 167, 192}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             1, 8, 8, 8, 8, 1, 11, 1, 25, 1, 27, 1, 29, 1, 8, 1, 11, 13, 25, 1}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                     AppletIDType.Applet_9_NEP, _
                     BlockIDType.Block_1, _
-                    New List(Of UInt32)(POL), _
-                    New List(Of UInt32)(DFL))
+                    New List(Of UInt32)(Offsets), _
+                    New List(Of UInt32)(Lengths))
     End Sub
     Private Sub Append_NEP_Block1_v0002()
-        Dim RFL() As DataField_NEP_Block1_v0002 = { _
+        Dim FieldIDs() As DataField_NEP_Block1_v0002 = { _
             DataField_NEP_Block1_v0002.NEP_DisabilityStatus, _
             DataField_NEP_Block1_v0002.NEP_RegdateNEP, _
             DataField_NEP_Block1_v0002.NEP_RegdateNHSO, _
@@ -764,21 +764,21 @@ Public Class CardJCOP31
 
         ' The first twenty entries match version 1. NEP_DT7 at 193 and NEP_DT7Desc at 194 follow
         ' where version 1 ends.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 5, 13, 21, 29, 37, 38, 49, 50, 75, 76, 103, 104, 133, _
             134, 142, 143, 154, 167, 192, 193, 194}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             1, 8, 8, 8, 8, 1, 11, 1, 25, 1, 27, 1, 29, 1, 8, 1, 11, 13, 25, 1, 1, 8}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                         AppletIDType.Applet_9_NEP, _
                         BlockIDType.Block_1, _
-                        New List(Of UInt32)(POL), _
-                        New List(Of UInt32)(DFL))
+                        New List(Of UInt32)(Offsets), _
+                        New List(Of UInt32)(Lengths))
     End Sub
     Private Sub Append_MOE_Block1_v0001()
-        Dim RFL() As DataField_MOE_Block1_v0001 = { _
+        Dim FieldIDs() As DataField_MOE_Block1_v0001 = { _
             DataField_MOE_Block1_v0001.MOE_Degree1, _
             DataField_MOE_Block1_v0001.MOE_Faculty1, _
             DataField_MOE_Block1_v0001.MOE_Major1, _
@@ -824,25 +824,25 @@ Public Class CardJCOP31
         ' Ten groups of Degree, Faculty, Major and GradDate, each 17 + 8 + 80 + 8 = 113 bytes.
         ' Group k starts at 4 + 113 × (k − 1), and MOE_Update follows the tenth at 4 + 10 × 113 =
         ' 1134.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 21, 29, 109, 117, 134, 142, 222, 230, 247, 255, _
             335, 343, 360, 368, 448, 456, 473, 481, 561, 569, 586, 594, _
             674, 682, 699, 707, 787, 795, 812, 820, 900, 908, 925, 933, _
             1013, 1021, 1038, 1046, 1126, 1134}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             17, 8, 80, 8, 17, 8, 80, 8, 17, 8, 80, 8, 17, 8, 80, 8, _
             17, 8, 80, 8, 17, 8, 80, 8, 17, 8, 80, 8, 17, 8, 80, 8, _
             17, 8, 80, 8, 17, 8, 80, 8, 8}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                         AppletIDType.Applet_10_MOE, _
                         BlockIDType.Block_1, _
-                        New List(Of UInt32)(POL), _
-                        New List(Of UInt32)(DFL))
+                        New List(Of UInt32)(Offsets), _
+                        New List(Of UInt32)(Lengths))
     End Sub
     Private Sub Append_MOE_Block1_v0002()
-        Dim RFL() As DataField_MOE_Block1_v0002 = { _
+        Dim FieldIDs() As DataField_MOE_Block1_v0002 = { _
             DataField_MOE_Block1_v0002.MOE_Degree1, _
             DataField_MOE_Block1_v0002.MOE_Faculty1, _
             DataField_MOE_Block1_v0002.MOE_Major1, _
@@ -897,43 +897,43 @@ Public Class CardJCOP31
         ' 4 + 137 × (k − 1), and MOE_Update sits at 4 + 8 × 137 = 1100. Degree1, Faculty1 and
         ' Major1 keep their version 1 offsets, but Major shrinks from 80 to 50 bytes, so every
         ' offset after it differs from version 1.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 21, 29, 79, 83, 133, 141, 158, 166, 216, 220, _
             270, 278, 295, 303, 353, 357, 407, 415, 432, 440, 490, 494, _
             544, 552, 569, 577, 627, 631, 681, 689, 706, 714, 764, 768, _
             818, 826, 843, 851, 901, 905, 955, 963, 980, 988, 1038, 1042, _
             1092, 1100}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             17, 8, 50, 4, 50, 8, 17, 8, 50, 4, 50, 8, 17, 8, 50, 4, _
             50, 8, 17, 8, 50, 4, 50, 8, 17, 8, 50, 4, 50, 8, 17, 8, _
             50, 4, 50, 8, 17, 8, 50, 4, 50, 8, 17, 8, 50, 4, 50, 8, 8}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                 AppletIDType.Applet_10_MOE, _
                 BlockIDType.Block_1, _
-                New List(Of UInt32)(POL), _
-                New List(Of UInt32)(DFL))
+                New List(Of UInt32)(Offsets), _
+                New List(Of UInt32)(Lengths))
     End Sub
     Private Sub Append_MOI5_Block1_v0001()
-        Dim RFL() As DataField_MOI5_Block1_v0001 = { _
+        Dim FieldIDs() As DataField_MOI5_Block1_v0001 = { _
             DataField_MOI5_Block1_v0001.HID_Public, _
             DataField_MOI5_Block1_v0001.Address_Public, _
             DataField_MOI5_Block1_v0001.MOI5_Update}
 
         ' HID_Public and Address_Public take the same offsets and lengths as HID and Address in
         ' MOI block 2: 11 bytes at 4 and 160 bytes at 15.
-        Dim POL() As UInt32 = { _
+        Dim Offsets() As UInt32 = { _
             4, 15, 175}
 
-        Dim DFL() As UInt32 = { _
+        Dim Lengths() As UInt32 = { _
             11, 160, 8}
 
-        _DataDic.Append(New List(Of UInt32)(RFL), _
+        _DataDic.Append(New List(Of UInt32)(FieldIDs), _
                        AppletIDType.Applet_11_MOI5, _
                        BlockIDType.Block_1, _
-                       New List(Of UInt32)(POL), _
-                       New List(Of UInt32)(DFL))
+                       New List(Of UInt32)(Offsets), _
+                       New List(Of UInt32)(Lengths))
     End Sub
 #End Region
 

@@ -323,9 +323,9 @@ Public Class CardJTOP20IDv2L2
             Case AppletIDType.Applet_1_MOI
                 ' MOI Block_1 supports versions 3 and 4, both laid out in Append_MOI_Block1_v0003
                 ' and Append_MOI_Block1_v0004.
-                Dim Block11_Versions() As UShort = {3, 4}
+                Dim Block1_Versions() As UShort = {3, 4}
                 Dim Block2_Versions() As UShort = {3}
-                result.Add(BlockIDType.Block_1, Block11_Versions)
+                result.Add(BlockIDType.Block_1, Block1_Versions)
                 ' Block_2 is listed here whether or not private data is included. The constructor
                 ' asks for it only when GetBlockListInApplet returned it.
                 result.Add(BlockIDType.Block_2, Block2_Versions)

@@ -268,44 +268,43 @@ Public Class CardKONA26CC
         Dim dicVer As New Dictionary(Of BlockIDType, UShort())
         Select Case AppletID
             Case AppletIDType.Applet_1_MOI
-                ' MOI_Block0 holds the versions of Block_1, and MOI_Block1 holds those of Block_2.
-                Dim MOI_Block0() As UShort = {3, 4}
-                Dim MOI_Block1() As UShort = {3}
-                dicVer.Add(BlockIDType.Block_1, MOI_Block0)
-                dicVer.Add(BlockIDType.Block_2, MOI_Block1)
+                Dim Block1_Versions() As UShort = {3, 4}
+                Dim Block2_Versions() As UShort = {3}
+                dicVer.Add(BlockIDType.Block_1, Block1_Versions)
+                dicVer.Add(BlockIDType.Block_2, Block2_Versions)
 
             ' MOI2, MOI3 and MOI4 share one version list.
             Case AppletIDType.Applet_2_MOI2, AppletIDType.Applet_3_MOI3, AppletIDType.Applet_4_MOI4
-                Dim MOI_Block0() As UShort = {3}
-                dicVer.Add(BlockIDType.Block_1, MOI_Block0)
+                Dim Block1_Versions() As UShort = {3}
+                dicVer.Add(BlockIDType.Block_1, Block1_Versions)
 
             Case AppletIDType.Applet_5_WVOT
-                Dim MOI_Block0() As UShort = {2}
-                dicVer.Add(BlockIDType.Block_1, MOI_Block0)
+                Dim Block1_Versions() As UShort = {2}
+                dicVer.Add(BlockIDType.Block_1, Block1_Versions)
 
             Case AppletIDType.Applet_6_NHSO
-                Dim MOI_Block0() As UShort = {2}
-                dicVer.Add(BlockIDType.Block_1, MOI_Block0)
+                Dim Block1_Versions() As UShort = {2}
+                dicVer.Add(BlockIDType.Block_1, Block1_Versions)
 
             Case AppletIDType.Applet_7_MOA
-                Dim MOI_Block0() As UShort = {1, 2}
-                dicVer.Add(BlockIDType.Block_1, MOI_Block0)
+                Dim Block1_Versions() As UShort = {1, 2}
+                dicVer.Add(BlockIDType.Block_1, Block1_Versions)
 
             Case AppletIDType.Applet_8_MOD
-                Dim MOI_Block0() As UShort = {1}
-                dicVer.Add(BlockIDType.Block_1, MOI_Block0)
+                Dim Block1_Versions() As UShort = {1}
+                dicVer.Add(BlockIDType.Block_1, Block1_Versions)
 
             Case AppletIDType.Applet_9_NEP
-                Dim MOI_Block0() As UShort = {1, 2}
-                dicVer.Add(BlockIDType.Block_1, MOI_Block0)
+                Dim Block1_Versions() As UShort = {1, 2}
+                dicVer.Add(BlockIDType.Block_1, Block1_Versions)
 
             Case AppletIDType.Applet_10_MOE
-                Dim MOI_Block0() As UShort = {1, 2}
-                dicVer.Add(BlockIDType.Block_1, MOI_Block0)
+                Dim Block1_Versions() As UShort = {1, 2}
+                dicVer.Add(BlockIDType.Block_1, Block1_Versions)
 
             Case AppletIDType.Applet_11_MOI5
-                Dim MOI_Block0() As UShort = {1}
-                dicVer.Add(BlockIDType.Block_1, MOI_Block0)
+                Dim Block1_Versions() As UShort = {1}
+                dicVer.Add(BlockIDType.Block_1, Block1_Versions)
 
         End Select
         ' ToList returns a new list, so a caller that changes it leaves these arrays untouched.
@@ -468,9 +467,9 @@ Public Class CardKONA26CC
                                                          , DataField_NEP_Block1_v0001.NEP_DT2, DataField_NEP_Block1_v0001.NEP_DT2Desc, DataField_NEP_Block1_v0001.NEP_DT3, DataField_NEP_Block1_v0001.NEP_DT3Desc, DataField_NEP_Block1_v0001.NEP_DT4, DataField_NEP_Block1_v0001.NEP_DT4Desc, DataField_NEP_Block1_v0001.NEP_DT5, DataField_NEP_Block1_v0001.NEP_DT5Desc _
                                                          , DataField_NEP_Block1_v0001.NEP_DT6, DataField_NEP_Block1_v0001.NEP_DT6Desc, DataField_NEP_Block1_v0001.NEP_GuardianPID, DataField_NEP_Block1_v0001.NEP_GuardianRelation, DataField_NEP_Block1_v0001.NEP_BDStatus}
         ' The fields are contiguous from 4, and the last field ends at 192+1=193.
-        Dim MOD_Block1_FieldOffset() As UInt32 = {4, 5, 13, 21, 29, 37, 38, 49, 50, 75, 76, 103, 104, 133, 134, 142, 143, 154, 167, 192}
-        Dim MOD_Block1_FieldLength() As UInt32 = {1, 8, 8, 8, 8, 1, 11, 1, 25, 1, 27, 1, 29, 1, 8, 1, 11, 13, 25, 1}
-        _DataDic.Append(New List(Of UInt32)(FieldIDList), AppletIDType.Applet_9_NEP, BlockIDType.Block_1, New List(Of UInt32)(MOD_Block1_FieldOffset), New List(Of UInt32)(MOD_Block1_FieldLength))
+        Dim NEP_Block1_FieldOffset() As UInt32 = {4, 5, 13, 21, 29, 37, 38, 49, 50, 75, 76, 103, 104, 133, 134, 142, 143, 154, 167, 192}
+        Dim NEP_Block1_FieldLength() As UInt32 = {1, 8, 8, 8, 8, 1, 11, 1, 25, 1, 27, 1, 29, 1, 8, 1, 11, 13, 25, 1}
+        _DataDic.Append(New List(Of UInt32)(FieldIDList), AppletIDType.Applet_9_NEP, BlockIDType.Block_1, New List(Of UInt32)(NEP_Block1_FieldOffset), New List(Of UInt32)(NEP_Block1_FieldLength))
     End Sub
 
     Private Sub Append_NEP_Block1_v0002()
@@ -480,9 +479,9 @@ Public Class CardKONA26CC
                                                          , DataField_NEP_Block1_v0002.NEP_DT7, DataField_NEP_Block1_v0002.NEP_DT7Desc}
         ' Version 2 keeps every version 1 offset. It adds NEP_DT7 at 193 and NEP_DT7Desc at 194,
         ' so the block ends at 202.
-        Dim MOD_Block1_FieldOffset() As UInt32 = {4, 5, 13, 21, 29, 37, 38, 49, 50, 75, 76, 103, 104, 133, 134, 142, 143, 154, 167, 192, 193, 194}
-        Dim MOD_Block1_FieldLength() As UInt32 = {1, 8, 8, 8, 8, 1, 11, 1, 25, 1, 27, 1, 29, 1, 8, 1, 11, 13, 25, 1, 1, 8}
-        _DataDic.Append(New List(Of UInt32)(FieldIDList), AppletIDType.Applet_9_NEP, BlockIDType.Block_1, New List(Of UInt32)(MOD_Block1_FieldOffset), New List(Of UInt32)(MOD_Block1_FieldLength))
+        Dim NEP_Block1_FieldOffset() As UInt32 = {4, 5, 13, 21, 29, 37, 38, 49, 50, 75, 76, 103, 104, 133, 134, 142, 143, 154, 167, 192, 193, 194}
+        Dim NEP_Block1_FieldLength() As UInt32 = {1, 8, 8, 8, 8, 1, 11, 1, 25, 1, 27, 1, 29, 1, 8, 1, 11, 13, 25, 1, 1, 8}
+        _DataDic.Append(New List(Of UInt32)(FieldIDList), AppletIDType.Applet_9_NEP, BlockIDType.Block_1, New List(Of UInt32)(NEP_Block1_FieldOffset), New List(Of UInt32)(NEP_Block1_FieldLength))
     End Sub
 
     Private Sub Append_MOE_Block1_v0001()

@@ -57,15 +57,11 @@ Public Class DataFieldDic
         End Get
     End Property
 
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42106 ' Function doesn't return a value on all code paths
     ''' <summary>
     ''' Adds one field per index, all in the same applet and block. Example: IDs {1, 2}, offsets
     ''' {0, 13}, sizes {13, 2} add two fields.
     ''' </summary>
     Friend Sub Append(DataFieldID As List(Of UInt32), AppletID As AppletIDType, BlockID As BlockIDType, DataOffset As List(Of UInt32), DataSize As List(Of UInt32))
-#Enable Warning BC42106 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
         ' Both count checks run before any insert, so a mismatch adds nothing. A repeated ID
         ' throws partway and keeps entries already added.
         If DataFieldID.Count <> DataOffset.Count Then Throw New Exception("จำนวนข้อมูลใน List ไม่เท่ากัน")
