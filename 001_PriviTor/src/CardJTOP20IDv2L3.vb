@@ -32,14 +32,14 @@ Public Class CardJTOP20IDv2L3
             _Blocks.Add(AppletID, GetBlockListInApplet(AppletID))
             ' Maps each block of this applet to the versions that block may hold. An applet with
             ' an empty block list gets an empty map.
-            Dim dicAppletBlock As New Dictionary(Of BlockIDType, List(Of UInt16))
+            Dim dicBlockVersion As New Dictionary(Of BlockIDType, List(Of UInt16))
             For Each BlockID In _Blocks(AppletID)
-                ' dicAppletBlock.Add throws on a repeated block id, so GetBlockListInApplet must
+                ' dicBlockVersion.Add throws on a repeated block id, so GetBlockListInApplet must
                 ' not list a block twice. GetBlockVersionListInBlock throws for a block it has no
                 ' versions for, so every listed block needs an entry there too.
-                dicAppletBlock.Add(BlockID, GetBlockVersionListInBlock(AppletID, BlockID))
+                dicBlockVersion.Add(BlockID, GetBlockVersionListInBlock(AppletID, BlockID))
             Next
-            _BlockVersions.Add(AppletID, dicAppletBlock)
+            _BlockVersions.Add(AppletID, dicBlockVersion)
         Next
         ' _DataDic starts empty and SetDataLayout appends into it, so layouts can only be added
         ' once construction has finished.

@@ -38,11 +38,11 @@ Public Class CardKONA26CC
             _Blocks.Add(App, GetBlockListInApplet(App))
             ' A new dictionary is made per applet. Dictionary.Add throws on a repeated key, so a
             ' block listed twice for one applet would stop construction.
-            Dim dicBSN As New Dictionary(Of BlockIDType, List(Of UShort))
+            Dim dicBlockVersion As New Dictionary(Of BlockIDType, List(Of UShort))
             For Each BK In _Blocks(App)
-                dicBSN.Add(BK, GetBlockVersionListInBlock(App, BK))
+                dicBlockVersion.Add(BK, GetBlockVersionListInBlock(App, BK))
             Next
-            _BlockVersions.Add(App, dicBSN)
+            _BlockVersions.Add(App, dicBlockVersion)
         Next
         ' This starts empty. Nothing is added until SetDataLayout is called with the version
         ' actually read from the card.
