@@ -25,15 +25,15 @@ namespace SELLEZOLibrary.Utils
         /// date is yyyyMMdd in the Buddhist era; for en-US, 543 is subtracted, e.g. 2560 becomes
         /// 2017. Unparseable dates give "".
         /// </summary>
-        private static string getDate(string date, string format)
+        private static string getDate(string date, string cultureName)
         {
             string year = date.Substring(0, 4);
             // int.Parse throws on non-digits for en-US before the try block, unlike the th-TH
             // path.
-            if (format == "en-US") { year = (int.Parse(date.Substring(0, 4)) - 543).ToString(); }
+            if (cultureName == "en-US") { year = (int.Parse(date.Substring(0, 4)) - 543).ToString(); }
             date = year + "-" + date.Substring(4, 2) + "-" + date.Substring(6, 2);
             DateTime dt;
-            CultureInfo culture = new CultureInfo(format);
+            CultureInfo culture = new CultureInfo(cultureName);
 
             try
             {
@@ -41,8 +41,7 @@ namespace SELLEZOLibrary.Utils
             }
             catch { return ""; }
 
-            string expiredate = dt.ToString("d MMM yyyy", culture);
-            return expiredate;
+            return dt.ToString("d MMM yyyy", culture);
         }
 
         /// <summary>
